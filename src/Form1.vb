@@ -201,7 +201,7 @@ Public Class Form1
 
 #Region " RICH TEXT EVENTS"
     Private Sub TextBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RTB.KeyDown
-        If My.Computer.Keyboard.CtrlKeyDown AndAlso e.KeyValue = 13 Then
+        If My.Computer.Keyboard.CtrlKeyDown AndAlso e.KeyCode = Keys.Enter Then
             e.Handled = True
             ' Unlike the button, which toggles, Ctrl+Enter always sets Running to True.
             Running = True
