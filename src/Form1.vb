@@ -83,7 +83,11 @@ Public Class Form1
     End Sub
     ' 
     Private Sub StartNotepadAndWait(ByVal file As String)
+        ' A missing list is first written from the current one, so the editor has a file to open.
+        If Not My.Computer.FileSystem.FileExists(file) Then System.IO.File.WriteAllLines(file, ComboBox_Model.Items.Cast(Of String)())
         Dim _Process As Process = System.Diagnostics.Process.Start(file)
+        ' An editor that is already running may take the file and give back no process to wait for.
+        If _Process Is Nothing Then Exit Sub
         _Process.WaitForInputIdle()
         ' This sleep loop blocks the UI thread until the editor exits, so Timer20ms ticks and
         ' ReadResponse pause meanwhile; the list is reloaded only after that.
@@ -99,9 +103,9 @@ Public Class Form1
                 ComboBox_Model.Items.Add(_line)
             Next
             ComboBox_Model.Text = cur
-            ' This needs at least one line in the file, because index 0 must exist. If the file is
-            ' missing, the designer's built-in list stays.
-            If ComboBox_Model.Text = "" Then ComboBox_Model.SelectedIndex = 0
+            ' An empty file leaves no index 0 and no selection. If the file is missing, the
+            ' designer's built-in list stays.
+            If ComboBox_Model.Text = "" AndAlso ComboBox_Model.Items.Count > 0 Then ComboBox_Model.SelectedIndex = 0
         End If
     End Sub
     '
