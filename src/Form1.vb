@@ -86,7 +86,8 @@ Public Class Form1
         ' A missing list is first written from the current one, so the editor has a file to open.
         If Not My.Computer.FileSystem.FileExists(file) Then System.IO.File.WriteAllLines(file, ComboBox_Model.Items.Cast(Of String)())
         Dim _Process As Process = System.Diagnostics.Process.Start(file)
-        ' An editor that is already running may take the file and give back no process to wait for.
+        ' An editor that is already running may take the file and give back no process to wait for;
+        ' the list is then reloaded at once.
         If _Process Is Nothing Then Exit Sub
         _Process.WaitForInputIdle()
         ' This sleep loop blocks the UI thread until the editor exits, so Timer20ms ticks and
